@@ -411,19 +411,14 @@ namespace MP3_Player_ActiveX {
     /// reach the handlers without any conversion.
     /// </summary>
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void __cPlayer_ErrorEventHandler([In, Out] ref int lErrNumber, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string sErrMessage);
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void __cPlayer_OpenMediaEventHandler([In, Out, MarshalAs(UnmanagedType.BStr)] ref string sMediaFile);
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void __cPlayer_PauseEventHandler();
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void __cPlayer_PlayEventHandler();
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void __cPlayer_StopPlayEventHandler();
     [ComImport]
     [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FHidden)]
@@ -547,7 +542,7 @@ namespace MP3_Player_ActiveX {
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809381)]
-        public virtual extern bool OpenMedia([In, MarshalAs(UnmanagedType.BStr)] string fName);
+        extern bool _cPlayer.OpenMedia([In, MarshalAs(UnmanagedType.BStr)] string fName);
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809382)]
@@ -599,6 +594,67 @@ namespace MP3_Player_ActiveX {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.BStr)]
         public virtual extern string SecondsAsTimeString([In] int Seconds);
+
+        public virtual extern event __cPlayer_ErrorEventHandler Error;
+
+        public virtual extern event __cPlayer_OpenMediaEventHandler OpenMedia;
+
+        public virtual extern event __cPlayer_PlayEventHandler Play;
+
+        public virtual extern event __cPlayer_StopPlayEventHandler StopPlay;
+
+        public virtual extern event __cPlayer_PauseEventHandler Pause;
+    }
+    /// <summary>
+    /// The coclass interface: _cPlayer with the events of __cPlayer, created as cPlayerClass.
+    /// </summary>
+    [ComImport]
+    [Guid("074551D1-773F-4F68-AAFF-D131EB40ED56")]
+    [CoClass(typeof(cPlayerClass))]
+    public interface cPlayer : _cPlayer, __cPlayer_Event {
+    }
+    /// <summary>
+    /// The events of __cPlayer as .NET events; the runtime hands adds and removes to
+    /// __cPlayer_EventProvider.
+    /// </summary>
+    [ComEventInterface(typeof(__cPlayer), typeof(__cPlayer_EventProvider))]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    [ComVisible(false)]
+    public interface __cPlayer_Event {
+        event __cPlayer_ErrorEventHandler Error;
+
+        event __cPlayer_OpenMediaEventHandler OpenMedia;
+
+        event __cPlayer_PlayEventHandler Play;
+
+        event __cPlayer_StopPlayEventHandler StopPlay;
+
+        event __cPlayer_PauseEventHandler Pause;
+    }
+    internal sealed partial class __cPlayer_EventProvider {
+        /// <summary>
+        /// Called by Dispose: unadvises every sink still in the list and releases the connection
+        /// point, under the same lock as add and remove.
+        /// </summary>
+#pragma warning disable 465
+        public void Finalize() {
+#pragma warning restore 465
+            Monitor.Enter(this);
+            try {
+                if (m_ConnectionPoint != null) {
+                    foreach (__cPlayer_SinkHelper oSink in m_aEventSinkHelpers) {
+                        m_ConnectionPoint.Unadvise(oSink.m_dwCookie);
+                    }
+                    UCOMIConnectionPoint oConnectionPoint = m_ConnectionPoint;
+                    m_ConnectionPoint = null;
+                    m_aEventSinkHelpers = null;
+                    Marshal.ReleaseComObject(oConnectionPoint);
+                }
+            } catch (Exception) {
+            } finally {
+                Monitor.Exit(this);
+            }
+        }
     }
 }
 #pragma warning restore 1591
