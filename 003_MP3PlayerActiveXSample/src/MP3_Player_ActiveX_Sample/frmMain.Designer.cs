@@ -54,6 +54,11 @@ namespace MP3_Player_ActiveX_Sample
             this.axcPlayer1.OcxState = (System.Windows.Forms.AxHost.State)resources.GetObject("axcPlayer1.OcxState");
             this.axcPlayer1.Size = new System.Drawing.Size(34, 34);
             this.axcPlayer1.TabIndex = 32;
+            this.axcPlayer1.Error += new AxMP3_Player_ActiveX.__cPlayer_ErrorEventHandler(this.axcPlayer1_Error);
+            this.axcPlayer1.OpenMediaEvent += new AxMP3_Player_ActiveX.__cPlayer_OpenMediaEventHandler(this.AxcPlayer1_OpenMediaEvent);
+            this.axcPlayer1.Play += new System.EventHandler(this.AxcPlayer1_Play);
+            this.axcPlayer1.Pause += new System.EventHandler(this.AxcPlayer1_Pause);
+            this.axcPlayer1.StopPlay += new System.EventHandler(this.AxcPlayer1_StopPlay);
             //
             //Label3
             //
