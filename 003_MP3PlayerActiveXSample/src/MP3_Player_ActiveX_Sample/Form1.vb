@@ -16,7 +16,7 @@ Public Class Form1
     End Sub
 
     Private Sub OpenAudioFile()
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         If Trim(OpenFileDialog1.FileName) <> "" Then
             txtAudioFile.Text = OpenFileDialog1.FileName
         Else

@@ -64,7 +64,8 @@ namespace MP3_Player_ActiveX_Sample
         }
         private void OpenAudioFile()
         {
-            OpenFileDialog1.ShowDialog();
+            if (OpenFileDialog1.ShowDialog() != DialogResult.OK)
+                return;
             // Only a non-blank name replaces the current path.
             if (Strings.Trim(OpenFileDialog1.FileName) != "")
             {
