@@ -634,7 +634,8 @@ namespace MP3_Player_ActiveX {
     internal sealed partial class __cPlayer_EventProvider {
         /// <summary>
         /// Called by Dispose: unadvises every sink still in the list and releases the connection
-        /// point, under the same lock as add and remove.
+        /// point, under the same lock as add and remove. Like a finalizer it throws nothing: a
+        /// connection point that is no COM object makes ReleaseComObject throw.
         /// </summary>
 #pragma warning disable 465
         public void Finalize() {
