@@ -65,7 +65,6 @@ namespace MP3_Player_ActiveX
                     length = (int)file.Properties.Duration.TotalMilliseconds;
             }
             catch (Exception e) {
-                length = 0;
                 return Fail(3, fName + ": " + e.Message);
             }
             media = fName;
