@@ -136,10 +136,10 @@ namespace MP3_Player_ActiveX {
                 int index = 0;
                 Monitor.Enter(this);
                 try {
-                    int count = m_aEventSinkHelpers.Count;
+                    int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                     // Only the first sink whose delegate equals value is unadvised, so a handler
-                    // added twice needs two removes. If nothing matches, the loop returns and
-                    // leaves the list and connection point as they were.
+                    // added twice needs two removes. If nothing matches, or there is no list (no
+                    // handler added yet), the loop returns and leaves things as they were.
                     do {
                         if (index >= count) {
                             return;
@@ -193,7 +193,7 @@ namespace MP3_Player_ActiveX {
                 int index = 0;
                 Monitor.Enter(this);
                 try {
-                    int count = m_aEventSinkHelpers.Count;
+                    int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                     do {
                         if (index >= count) {
                             return;
@@ -241,7 +241,7 @@ namespace MP3_Player_ActiveX {
                 int index = 0;
                 Monitor.Enter(this);
                 try {
-                    int count = m_aEventSinkHelpers.Count;
+                    int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                     do {
                         if (index >= count) {
                             return;
@@ -289,7 +289,7 @@ namespace MP3_Player_ActiveX {
                 int index = 0;
                 Monitor.Enter(this);
                 try {
-                    int count = m_aEventSinkHelpers.Count;
+                    int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                     do {
                         if (index >= count) {
                             return;
@@ -337,7 +337,7 @@ namespace MP3_Player_ActiveX {
                 int index = 0;
                 Monitor.Enter(this);
                 try {
-                    int count = m_aEventSinkHelpers.Count;
+                    int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                     do {
                         if (index >= count) {
                             return;
