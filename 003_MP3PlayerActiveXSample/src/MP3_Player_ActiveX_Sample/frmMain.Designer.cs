@@ -201,6 +201,7 @@ namespace MP3_Player_ActiveX_Sample
             this.Name = "frmMain";
             this.Text = "MP3 Player ActiveX Sample";
             this.Load += new System.EventHandler(this.frmMain_Load);
+            this.FormClosed += new System.Windows.Forms.FormClosedEventHandler(this.frmMain_FormClosed);
             ((System.ComponentModel.ISupportInitialize)this.sld).EndInit();
             ((System.ComponentModel.ISupportInitialize)this.axcPlayer1).EndInit();
             this.ResumeLayout(false);

@@ -58,6 +58,11 @@ namespace MP3_Player_ActiveX_Sample
             axcPlayer1.Init("Trial Mode.");
         }
 
+        private void frmMain_FormClosed(object sender, FormClosedEventArgs e)
+        {
+            axcPlayer1.DeInit();
+        }
+
         private void cmdPick_Click(object sender, EventArgs e)
         {
             OpenAudioFile();
