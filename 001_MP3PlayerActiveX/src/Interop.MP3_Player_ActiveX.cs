@@ -80,7 +80,6 @@ namespace MP3_Player_ActiveX {
             m_PlayDelegate = null;
             m_OpenMediaDelegate = null;
             m_ErrorDelegate = null;
-            return;
         }
     }
     internal sealed partial class __cPlayer_EventProvider :
@@ -98,11 +97,11 @@ namespace MP3_Player_ActiveX {
         /// </summary>
         private void Init() {
             UCOMIConnectionPoint oConnectionPoint = default;
-            // The byte array is the IID passed to FindConnectionPoint. It must name the control's
-            // source interface, or the lookup fails.
-            Guid guid750b3cb1_605e_4fab_bdca_65864a2347bc = new Guid(new byte[] {222, 128, 7, 133, 94, 116, 49, 64, 162, 84, 20, 82, 178, 64, 153, 240});
-            m_ConnectionPointContainer.FindConnectionPoint(ref guid750b3cb1_605e_4fab_bdca_65864a2347bc, out oConnectionPoint);
-            m_ConnectionPoint = (UCOMIConnectionPoint)oConnectionPoint;
+            // The IID passed to FindConnectionPoint must name the control's source interface,
+            // __cPlayer, or the lookup fails.
+            Guid iid = typeof(__cPlayer).GUID;
+            m_ConnectionPointContainer.FindConnectionPoint(ref iid, out oConnectionPoint);
+            m_ConnectionPoint = oConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
 
