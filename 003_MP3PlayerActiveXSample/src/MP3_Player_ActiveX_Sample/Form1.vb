@@ -70,9 +70,7 @@ Public Class Form1
     End Sub
 
     Private Sub sld_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles sld.Scroll
-        Dim ilPos As Integer
-        ilPos = sld.Value
-        AxcPlayer1.MediaSeek(ilPos)
+        AxcPlayer1.MediaSeek(sld.Value)
     End Sub
     Private Sub sld_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles sld.MouseDown
         ' The timer stops while the thumb is held so ticks don't move it during a drag.

@@ -24,15 +24,13 @@ namespace MP3_Player_ActiveX_Sample
         {
             get
             {
-                frmMain result;
                 // Creates a form on first use if none has been built; the constructor records only
                 // the first instance.
                 if (_InstancePtr == null)
                 {
                     _InstancePtr = new frmMain();
                 }
-                result = _InstancePtr;
-                return result;
+                return _InstancePtr;
             }
         }
         protected static frmMain _InstancePtr = null;
@@ -129,11 +127,7 @@ namespace MP3_Player_ActiveX_Sample
 
         private void sld_Scroll(object sender, EventArgs e)
         {
-            int MediaPos = 0;
-
-            MediaPos = sld.Value;
-
-            axcPlayer1.MediaSeek(MediaPos);
+            axcPlayer1.MediaSeek(sld.Value);
 
         }
         private string Now()
